@@ -54,6 +54,7 @@ Public Class FrmMain
         If My.Settings.LocForm.X = 0 And My.Settings.LocForm.Y = 0 Then
             Me.StartPosition = FormStartPosition.CenterScreen
         Else
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = My.Settings.LocForm
         End If
 
@@ -63,6 +64,7 @@ Public Class FrmMain
         MouseHook = SetWindowsHookEx(WH_MOUSE_LL, MouseHookDelegate, 0, 0)
         demoThread = New Threading.Thread(AddressOf ThreadProcUnsafe)
         demoThread.Start()
+        StartProgramm()
 
         If My.Settings.ShowLupa = True Then
             FrmLit.Show()
@@ -73,6 +75,11 @@ Public Class FrmMain
     Private Sub ColorPanel_DoubleClick(sender As Object, e As EventArgs) Handles ColorPanel.DoubleClick
         ' The tray icon's double-click shows the form again.
         Visible = False
+    End Sub
+
+    Private Sub FormMD(sender As Object, e As MouseEventArgs)
+        ' The pressed point in the form's own coordinates.
+        pt = PointToClient(MousePosition)
     End Sub
 
     Private Sub FormMM(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, WhiteSloy.MouseMove, PictureN.MouseMove
@@ -172,23 +179,25 @@ Public Class FrmMain
     Private Sub ThreadProcUnsafe()
         Dim updatedText As String
         Do
+            Invoke(Sub()
 
-            ColorPanel.BackColor = GetScreenPixel(Cursor.Position)
-            LabelR.Text = GetScreenPixel(Cursor.Position).R.ToString
-            LabelG.Text = GetScreenPixel(Cursor.Position).G.ToString
-            LabelB.Text = GetScreenPixel(Cursor.Position).B.ToString
+                ColorPanel.BackColor = GetScreenPixel(Cursor.Position)
+                LabelR.Text = GetScreenPixel(Cursor.Position).R.ToString
+                LabelG.Text = GetScreenPixel(Cursor.Position).G.ToString
+                LabelB.Text = GetScreenPixel(Cursor.Position).B.ToString
 
-            ' ToArgb puts the alpha byte first, and removing "FF" strips it. For example, opaque
-            ' R98 G203 B252 gives FF62CBFC, which becomes 62CBFC.
-            HexColor.Text = Replace(Hex(GetScreenPixel(Cursor.Position).ToArgb.ToString()), "FF", "")
+                ' ToArgb puts the alpha byte first, and removing "FF" strips it. For example, opaque
+                ' R98 G203 B252 gives FF62CBFC, which becomes 62CBFC.
+                HexColor.Text = Replace(Hex(GetScreenPixel(Cursor.Position).ToArgb.ToString()), "FF", "")
 
-            updatedText = HexColor.Text
-            ' Pure white, FFFFFFFF, loses every FF pair and leaves an empty string. This puts the
-            ' white code back.
-            If updatedText = Nothing Then
-                HexColor.Text = ("ffffff")
-            End If
+                updatedText = HexColor.Text
+                ' Pure white, FFFFFFFF, loses every FF pair and leaves an empty string. This puts the
+                ' white code back.
+                If updatedText = Nothing Then
+                    HexColor.Text = ("ffffff")
+                End If
 
+            End Sub)
         Loop Until True = False
     End Sub
 
