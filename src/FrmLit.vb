@@ -5,7 +5,7 @@ Public Class FrmLit
     End Sub
 
     Private Sub FrmLit_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
-        ' The screen around the pointer, each pixel drawn as an 8 x 8 square.
+        ' The screen around the pointer, enlarged eight times.
         Using shot As New Bitmap(ClientSize.Width \ 8, ClientSize.Height \ 8)
             Using g = Graphics.FromImage(shot)
                 g.CopyFromScreen(Cursor.Position.X - shot.Width \ 2, Cursor.Position.Y - shot.Height \ 2, 0, 0, shot.Size)
