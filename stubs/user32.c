@@ -1,6 +1,7 @@
 /* Stand-in for Windows' user32 mouse hook, which Linux does not have: SetWindowsHookExA,
  * CallNextHookEx and UnhookWindowsHookEx as FrmMain declares them. Built with gcc against libX11
- * into libuser32.so, which Mono finds through LD_LIBRARY_PATH.
+ * into libuser32.so, which Mono finds through LD_LIBRARY_PATH (tests/run builds it). It is linked
+ * with -z nodelete: Mono unloads the library at exit while the polling thread still runs in it.
  *
  * A thread of its own polls the X pointer every few milliseconds and calls the hook procedure
  * on each left-button press, as a global low-level mouse hook would. Only the left button is

@@ -219,6 +219,7 @@ Public Class JobTests
     <Fact>
     Sub MiddlePressOpensTheMagnifierAndClosingItSetsTheHookAgain()
         FrmMain.Show()
+        Assert.True(Sampled("62cbfc"))
         ' The stand-in reports no middle button, so the hook procedure is called as Windows would.
         GetType(FrmMain).GetMethod("MouseProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FrmMain, {0, &H207, Nothing})
         Assert.True(FrmLit.Visible)
