@@ -21,7 +21,7 @@ Public Class FrmMain
     End Function
 
     <DllImport("user32", EntryPoint:="CallNextHookEx", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Private Shared Function CallNextHookEx(ByVal hHook As Integer, ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As MSLLHOOKSTRUCT) As Integer
+    Private Shared Function CallNextHookEx(ByVal hHook As Integer, ByVal nCode As Integer, ByVal wParam As Integer, ByRef lParam As MSLLHOOKSTRUCT) As Integer
     End Function
 
     <DllImport("user32", EntryPoint:="UnhookWindowsHookEx", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
@@ -63,6 +63,7 @@ Public Class FrmMain
         ' this thread, so this thread's message loop must keep running.
         MouseHook = SetWindowsHookEx(WH_MOUSE_LL, MouseHookDelegate, 0, 0)
         demoThread = New Threading.Thread(AddressOf ThreadProcUnsafe)
+        demoThread.IsBackground = True
         demoThread.Start()
         StartProgramm()
 
@@ -178,27 +179,30 @@ Public Class FrmMain
 
     Private Sub ThreadProcUnsafe()
         Dim updatedText As String
-        Do
-            Invoke(Sub()
+        Try
+            Do
+                Invoke(Sub()
 
-                ColorPanel.BackColor = GetScreenPixel(Cursor.Position)
-                LabelR.Text = GetScreenPixel(Cursor.Position).R.ToString
-                LabelG.Text = GetScreenPixel(Cursor.Position).G.ToString
-                LabelB.Text = GetScreenPixel(Cursor.Position).B.ToString
+                    ColorPanel.BackColor = GetScreenPixel(Cursor.Position)
+                    LabelR.Text = GetScreenPixel(Cursor.Position).R.ToString
+                    LabelG.Text = GetScreenPixel(Cursor.Position).G.ToString
+                    LabelB.Text = GetScreenPixel(Cursor.Position).B.ToString
 
-                ' ToArgb puts the alpha byte first, and removing "FF" strips it. For example, opaque
-                ' R98 G203 B252 gives FF62CBFC, which becomes 62CBFC.
-                HexColor.Text = Replace(Hex(GetScreenPixel(Cursor.Position).ToArgb.ToString()), "FF", "")
+                    ' ToArgb puts the alpha byte first, and the last six digits are the colour. For
+                    ' example, opaque R98 G203 B252 gives FF62CBFC, which becomes 62CBFC.
+                    HexColor.Text = Strings.Right(Hex(GetScreenPixel(Cursor.Position).ToArgb.ToString()), 6)
 
-                updatedText = HexColor.Text
-                ' Pure white, FFFFFFFF, loses every FF pair and leaves an empty string. This puts the
-                ' white code back.
-                If updatedText = Nothing Then
-                    HexColor.Text = ("ffffff")
-                End If
+                    updatedText = HexColor.Text
+                    ' An empty code is shown as white.
+                    If updatedText = Nothing Then
+                        HexColor.Text = ("ffffff")
+                    End If
 
-            End Sub)
-        Loop Until True = False
+                End Sub)
+            Loop Until True = False
+        Catch ex As InvalidOperationException
+            ' Invoke fails once the form is closed and its window is gone, and sampling ends.
+        End Try
     End Sub
 
     Private Sub HexColor_DoubleClick(sender As Object, e As EventArgs) Handles HexColor.DoubleClick
@@ -254,8 +258,7 @@ Public Class FrmMain
         End If
 
 
-        ' A red channel of FF is removed along with alpha. For example, FFFF1234 leaves 1234, and
-        ' this turns it back into ff1234.
+        ' A four-digit code is taken for one that lost a red channel of FF, which is put back.
         If HexColor.Text.Length = 4 Then
             HexColor.Text = "ff" + HexColor.Text
         End If
@@ -287,13 +290,13 @@ Public Class FrmMain
         Dim ProcessName As String = System.IO.Path.GetFileNameWithoutExtension(ModuleName)
 
         Dim P() As Process = Process.GetProcessesByName(ProcessName)
-        ' More than one process with this executable's name means a second copy is running. One is
-        ' ended, and this window is shown again.
+        ' More than one process with this executable's name means a second copy is running. The
+        ' other one is ended (P(0) may be this copy), and this window is shown again.
         If P.Length > 1 Then
-            P(0).Kill()
+            P(If(P(0).Id = Process.GetCurrentProcess.Id, 1, 0)).Kill()
             Visible = True
             ' Resume throws on a thread that is not suspended, so the state is checked first.
-            If demoThread.ThreadState = Threading.ThreadState.Suspended Then
+            If demoThread.ThreadState.HasFlag(Threading.ThreadState.Suspended) Then
                 demoThread.Resume()
             End If
 

@@ -64,7 +64,7 @@ int SetWindowsHookExA(int idHook, HOOKPROC lpfn, int hmod, int dwThreadId)
     return 1;
 }
 
-int CallNextHookEx(int hHook, int nCode, int wParam, MSLLHOOKSTRUCT lParam)
+int CallNextHookEx(int hHook, int nCode, int wParam, MSLLHOOKSTRUCT *lParam)
 {
     return 0;
 }

@@ -75,12 +75,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub HexFixUpsKeepWhiteAndARedChannelOfFF()
+    Sub HexCodeKeepsEveryChannelOfFF()
         FrmMain.Show()
         Backdrop("-solid white")
         Assert.True(Sampled("ffffff"))
         Backdrop("-solid '#FF1234'")
         Assert.True(Sampled("ff1234"))
+        Backdrop("-solid '#12FF34'")
+        Assert.True(Sampled("12ff34"))
     End Sub
 
     <Fact>
@@ -171,13 +173,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub ClosingTheWindowRemovesTheHook()
+    Sub ClosingTheWindowEndsSamplingAndRemovesTheHook()
         FrmMain.Show()
-        StopSampling()
-        Dim main = FrmMain
+        Assert.True(Sampled("62cbfc"))
+        Dim main = FrmMain, sampler = FrmMain.demoThread
+        ' Sampling ends with the window, and a frozen sampler keeps no program running.
+        Assert.True(sampler.IsBackground)
         FrmMain.demoThread = New Thread(Sub() Thread.Sleep(3000))
         FrmMain.demoThread.Start()
         main.Close()
+        Pump(5, Function() Not sampler.IsAlive)
+        Assert.False(sampler.IsAlive)
         Press(Away)
         Assert.False(Suspended())
     End Sub
@@ -254,11 +260,10 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub SecondCopyLeavesOneRunning()
-        Start()
-        Start()
-        Pump(20, Function() Process.GetProcessesByName("Pipetka").Length = 1)
-        Assert.Single(Process.GetProcessesByName("Pipetka"))
+    Sub SecondCopyEndsTheFirst()
+        Dim first = Start(), second = Start()
+        Assert.True(first.WaitForExit(20000))
+        Assert.False(second.HasExited)
     End Sub
 
 End Class
