@@ -62,9 +62,9 @@ Public Class FrmMain
         ' WH_MOUSE_LL with module 0 and thread 0 is a global low-level hook. Its callback runs on
         ' this thread, so this thread's message loop must keep running.
         MouseHook = SetWindowsHookEx(WH_MOUSE_LL, MouseHookDelegate, 0, 0)
-        demoThread = New Threading.Thread(AddressOf ThreadProcUnsafe)
-        demoThread.IsBackground = True
-        demoThread.Start()
+        samplingThread = New Threading.Thread(AddressOf SampleColor)
+        samplingThread.IsBackground = True
+        samplingThread.Start()
         StartProgramm()
 
         If My.Settings.ShowLupa = True Then
@@ -86,7 +86,7 @@ Public Class FrmMain
     Private Sub FormMM(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, WhiteSloy.MouseMove, PictureN.MouseMove
 
         If Control.MouseButtons = MouseButtons.Left Then
-            demoThread.Suspend()
+            samplingThread.Suspend()
             ' This reduces to MousePosition minus pt, so the point pt of the form stays under the
             ' pointer while dragging.
             Left = Location.X + (MousePosition.X - Location.X) - pt.X
@@ -118,7 +118,7 @@ Public Class FrmMain
     End Property
 
 
-    Public Shared demoThread As Threading.Thread = Nothing
+    Public Shared samplingThread As Threading.Thread = Nothing
     Public Shared blocked As Boolean = Nothing
 
     Private Sub ExitItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitItem.Click
@@ -144,7 +144,7 @@ Public Class FrmMain
             Select Case wParam
                 Case WM_LBUTTONDOWN
                     If blocked = False Then
-                        demoThread.Suspend()
+                        samplingThread.Suspend()
                     Else
                         Try
                             System.Diagnostics.Process.Start("http://tools.example")
@@ -158,7 +158,7 @@ Public Class FrmMain
             If wParam = WM_MBUTTONDOWN And Visible = True Then
 
                 Try
-                    demoThread.Suspend()
+                    samplingThread.Suspend()
                     System.Threading.Thread.Sleep(5)
                     FrmLit.Show()
                     UnhookWindowsHookEx(MouseHook)
@@ -177,7 +177,7 @@ Public Class FrmMain
         Return CallNextHookEx(MouseHook, nCode, wParam, lParam)
     End Function
 
-    Private Sub ThreadProcUnsafe()
+    Private Sub SampleColor()
         Dim updatedText As String
         Try
             Do
@@ -230,7 +230,7 @@ Public Class FrmMain
         End If
 
         If Control.MouseButtons = MouseButtons.Left And blocked = False Then
-            demoThread.Suspend()
+            samplingThread.Suspend()
             Left = Location.X + (MousePosition.X - Location.X) - pt.X
             Top = Location.Y + (MousePosition.Y - Location.Y) - pt.Y
         End If
@@ -279,7 +279,7 @@ Public Class FrmMain
 
     Private Sub ColorPanel_MouseClick(sender As Object, e As MouseEventArgs) Handles ColorPanel.MouseClick
         If blocked = False And clk = True Then
-            demoThread.Resume()
+            samplingThread.Resume()
         End If
     End Sub
 
@@ -296,8 +296,8 @@ Public Class FrmMain
             P(If(P(0).Id = Process.GetCurrentProcess.Id, 1, 0)).Kill()
             Visible = True
             ' Resume throws on a thread that is not suspended, so the state is checked first.
-            If demoThread.ThreadState.HasFlag(Threading.ThreadState.Suspended) Then
-                demoThread.Resume()
+            If samplingThread.ThreadState.HasFlag(Threading.ThreadState.Suspended) Then
+                samplingThread.Resume()
             End If
 
         End If

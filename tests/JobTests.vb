@@ -25,17 +25,17 @@ Public Class JobTests
     End Sub
 
     Private Sub StopSampling()
-        Dim sampler = FrmMain.demoThread
+        Dim sampler = FrmMain.samplingThread
         If sampler IsNot Nothing Then
             If Suspended() Then sampler.Resume()
             sampler.Abort()
             sampler.Join()
-            FrmMain.demoThread = Nothing
+            FrmMain.samplingThread = Nothing
         End If
     End Sub
 
     Private Function Suspended() As Boolean
-        Return (FrmMain.demoThread.ThreadState And (ThreadState.Suspended Or ThreadState.SuspendRequested)) <> 0
+        Return (FrmMain.samplingThread.ThreadState And (ThreadState.Suspended Or ThreadState.SuspendRequested)) <> 0
     End Function
 
     Private Function Sampled(hex As String) As Boolean
@@ -176,11 +176,11 @@ Public Class JobTests
     Sub ClosingTheWindowEndsSamplingAndRemovesTheHook()
         FrmMain.Show()
         Assert.True(Sampled("62cbfc"))
-        Dim main = FrmMain, sampler = FrmMain.demoThread
+        Dim main = FrmMain, sampler = FrmMain.samplingThread
         ' Sampling ends with the window, and a frozen sampler keeps no program running.
         Assert.True(sampler.IsBackground)
-        FrmMain.demoThread = New Thread(Sub() Thread.Sleep(3000))
-        FrmMain.demoThread.Start()
+        FrmMain.samplingThread = New Thread(Sub() Thread.Sleep(3000))
+        FrmMain.samplingThread.Start()
         main.Close()
         Pump(5, Function() Not sampler.IsAlive)
         Assert.False(sampler.IsAlive)
