@@ -21,7 +21,7 @@ Public Class FrmLit
         My.Settings.Save()
         FrmSetting.CheckBox2.Checked = False
         ' MouseProc removes the hook when it opens the magnifier.
-        FrmMain.Lupss()
+        FrmMain.InstallMouseHook()
     End Sub
 
 End Class

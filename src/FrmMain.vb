@@ -154,7 +154,7 @@ Public Class FrmMain
                     End If
             End Select
             ' A middle click while the form is shown opens the magnifier and removes the hook.
-            ' Later clicks stop reaching MouseProc until Lupss installs it again.
+            ' Later clicks stop reaching MouseProc until InstallMouseHook installs it again.
             If wParam = WM_MBUTTONDOWN And Visible = True Then
 
                 Try
@@ -272,7 +272,7 @@ Public Class FrmMain
         FrmAbout.Show()
     End Sub
 
-    Sub Lupss()
+    Sub InstallMouseHook()
         MouseHookDelegate = New MouseProcDelegate(AddressOf MouseProc)
         MouseHook = SetWindowsHookEx(WH_MOUSE_LL, MouseHookDelegate, 0, 0)
     End Sub
