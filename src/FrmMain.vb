@@ -42,13 +42,13 @@ Public Class FrmMain
     Public Sub New()
         InitializeComponent()
         ' Dragging works from the form and from the controls covering it.
-        AddHandler Me.MouseDown, AddressOf FormMD
-        AddHandler WhiteSloy.MouseDown, AddressOf FormMD
-        AddHandler ColorPanel.MouseDown, AddressOf FormMD
-        AddHandler PictureN.MouseDown, AddressOf FormMD
+        AddHandler Me.MouseDown, AddressOf FormMouseDown
+        AddHandler WhiteSloy.MouseDown, AddressOf FormMouseDown
+        AddHandler ColorPanel.MouseDown, AddressOf FormMouseDown
+        AddHandler PictureN.MouseDown, AddressOf FormMouseDown
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmMain_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' A saved location of 0,0 counts as never saved. A form really dragged to 0,0 is also
         ' centred on the next start.
         If My.Settings.LocForm.X = 0 And My.Settings.LocForm.Y = 0 Then
@@ -78,12 +78,12 @@ Public Class FrmMain
         Visible = False
     End Sub
 
-    Private Sub FormMD(sender As Object, e As MouseEventArgs)
+    Private Sub FormMouseDown(sender As Object, e As MouseEventArgs)
         ' The pressed point in the form's own coordinates.
         pt = PointToClient(MousePosition)
     End Sub
 
-    Private Sub FormMM(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, WhiteSloy.MouseMove, PictureN.MouseMove
+    Private Sub FormMouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, WhiteSloy.MouseMove, PictureN.MouseMove
 
         If Control.MouseButtons = MouseButtons.Left Then
             samplingThread.Suspend()
