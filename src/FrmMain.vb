@@ -119,7 +119,7 @@ Public Class FrmMain
 
 
     Public Shared samplingThread As Threading.Thread = Nothing
-    Public Shared blocked As Boolean = Nothing
+    Public Shared blocked As Boolean = False
 
     Private Sub ExitItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitItem.Click
 
@@ -178,7 +178,6 @@ Public Class FrmMain
     End Function
 
     Private Sub SampleColor()
-        Dim updatedText As String
         Try
             Do
                 Invoke(Sub()
@@ -190,16 +189,15 @@ Public Class FrmMain
 
                     ' ToArgb puts the alpha byte first, and the last six digits are the colour. For
                     ' example, opaque R98 G203 B252 gives FF62CBFC, which becomes 62CBFC.
-                    HexColor.Text = Strings.Right(Hex(GetScreenPixel(Cursor.Position).ToArgb.ToString()), 6)
+                    HexColor.Text = Strings.Right(Hex(GetScreenPixel(Cursor.Position).ToArgb), 6)
 
-                    updatedText = HexColor.Text
                     ' An empty code is shown as white.
-                    If updatedText = Nothing Then
-                        HexColor.Text = ("ffffff")
+                    If HexColor.Text = Nothing Then
+                        HexColor.Text = "ffffff"
                     End If
 
                 End Sub)
-            Loop Until True = False
+            Loop
         Catch ex As InvalidOperationException
             ' Invoke fails once the form is closed and its window is gone, and sampling ends.
         End Try
